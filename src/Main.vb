@@ -1168,4 +1168,281 @@ Public Class Main
         Next
     End Sub
 
+    ''' <summary>
+    ''' Lists the traces of one kind, by its tree node name, as checked list items. A place that
+    ''' can't be read is skipped.
+    ''' </summary>
+    Private Sub Scan(name As String)
+        If Not startPath Like "*Debug" Then On Error Resume Next
+        Dim node = ttv.Nodes(name.Substring(0, name.LastIndexOf("."))).Nodes(name)
+        lDescProg.Text = Nosa("scanning") & node.Parent.Text.Replace("&", "&&") & " -> " & node.Text.Replace("&", "&&")
+
+        Dim appData = Environment.GetFolderPath(Environment.SpecialFolder.ApplicationData)
+        Dim explorer = "HKCU\Software\Microsoft\Windows\CurrentVersion\Explorer"
+        Dim applets = "HKCU\Software\Microsoft\Windows\CurrentVersion\Applets"
+        Select Case name
+            Case "prv.wma.rd" : ScanFiles(node, appData & "\Microsoft\Windows\Recent")
+            Case "prv.wma.rhsm" : ScanRegValues(node, explorer & "\RunMRU")
+            Case "prv.wma.sh" : ScanRegKey(node, explorer & "\WordWheelQuery")
+            Case "prv.wma.osh"
+                ScanRegKey(node, explorer & "\ComDlg32\OpenSavePidlMRU")
+                ScanRegKey(node, explorer & "\ComDlg32\LastVisitedPidlMRU")
+            Case "prv.wma.mc" : ScanRegValues(node, "HKCU\Software\Classes\Local Settings\Software\Microsoft\Windows\Shell\MuiCache")
+            Case "prv.wma.suf" : ScanRegKey(node, explorer & "\UserAssist")
+            Case "prv.wma.oem"
+                ScanRegKey(node, explorer & "\RecentDocs")
+                ScanRegKey(node, explorer & "\TypedPaths")
+            Case "prv.wma.ge" : ScanRegKey(node, "HKCU\Software\Microsoft\Windows\CurrentVersion\GameUX")
+            Case "prv.wma.mch" : ScanRegKey(node, explorer & "\Map Network Drive MRU")
+            Case "prv.wma.o" : ScanFiles(node, appData & "\Microsoft\Office\Recent")
+            Case "prv.wma.wd" : ScanFiles(node, Environment.GetFolderPath(Environment.SpecialFolder.CommonApplicationData) & "\Microsoft\Windows Defender\Scans\History\Service")
+            Case "prv.wma.n" : ScanFiles(node, appData & "\Microsoft\Windows\Network Shortcuts")
+            Case "prv.wma.p" : ScanRegValues(node, applets & "\Paint\Recent File List")
+            Case "prv.wma.wp" : ScanRegValues(node, applets & "\Wordpad\Recent File List")
+            Case "prv.wma.re"
+                ScanRegValues(node, applets & "\Regedit", "LastKey")
+                ScanRegKey(node, applets & "\Regedit\Favorites")
+            Case "prv.wma.rdt"
+                ScanRegValues(node, "HKCU\Software\Microsoft\Terminal Server Client\Default")
+                ScanRegKey(node, "HKCU\Software\Microsoft\Terminal Server Client\Servers")
+            Case "prv.wma.m"
+                ScanRegKey(node, "HKCU\Software\Microsoft\MediaPlayer\Player\RecentFileList")
+                ScanRegKey(node, "HKCU\Software\Microsoft\MediaPlayer\Player\RecentURLList")
+        End Select
+        If name Like "prv.wma.*" Then Exit Sub
+
+        ' Browser kinds: GC, ME or MF from the node name, read in that browser's profile folder.
+        Dim code = name.Split("."c)(1).ToUpper, dataPath As String
+        Select Case code
+            Case "GC" : dataPath = gcDataPath
+            Case "ME" : dataPath = meDataPath
+            Case "MF" : dataPath = mfDataPath
+        End Select
+        If dataPath Is Nothing Then Exit Sub
+        Dim mf = code = "MF"
+
+        Select Case node.Tag.ToString
+            Case "prv.bh"
+                If mf Then ScanDb(node, code, "places.sqlite", "moz_places", "url") Else ScanDb(node, code, "History", "urls", "url")
+            Case "prv.dh"
+                If mf Then
+                    ScanDb(node, code, "places.sqlite", "moz_annos", "content", " WHERE anno_attribute_id IN (SELECT id FROM moz_anno_attributes WHERE name = ?)", "downloads/destinationFileURI")
+                Else
+                    ScanDb(node, code, "History", "downloads", "target_path")
+                End If
+            Case "prv.c"
+                If mf Then ScanDb(node, code, "cookies.sqlite", "moz_cookies", "host&path") Else ScanDb(node, code, "Cookies", "cookies", "host_key")
+            Case "prv.afd"
+                If mf Then ScanDb(node, code, "formhistory.sqlite", "moz_formhistory", "value") Else ScanDb(node, code, "Web Data", "autofill", "value")
+            Case "prv.sp"
+                If mf Then
+                    ScanPath(node, dataPath & "\logins.json")
+                    ScanPath(node, dataPath & "\key4.db")
+                Else
+                    ScanDb(node, code, "Login Data", "logins", "origin_url")
+                End If
+                If code = "ME" Then ScanVault(node)
+            Case "prv.cdf"
+                If mf Then
+                    ' Firefox keeps its cache in the local app-data profile of the same name.
+                    ScanFiles(node, Environment.GetFolderPath(Environment.SpecialFolder.LocalApplicationData) & "\Mozilla\Firefox\Profiles\" & _
+                              dataPath.Substring(dataPath.LastIndexOfAny({"\"c, "/"c}) + 1) & "\cache2")
+                Else
+                    ScanFiles(node, dataPath & "\Cache")
+                End If
+            Case "prv.s"
+                For Each f In If(mf, {"sessionstore.jsonlz4", "sessionstore-backups"}, {"Current Session", "Current Tabs", "Last Session", "Last Tabs", "Sessions"})
+                    ScanPath(node, dataPath & "\" & f)
+                Next
+            Case "prv.cd"
+                ' One item per browser, sized by the databases that Clean compacts.
+                Dim total As Long
+                For Each f In If(mf, {"places.sqlite", "cookies.sqlite", "formhistory.sqlite"}, {"History", "Cookies", "Web Data", "Login Data"})
+                    If File.Exists(dataPath & "\" & f) Then total += New FileInfo(dataPath & "\" & f).Length
+                Next
+                If total > 0 Then AddTrace(node, "NOL:" & code, Nosa("compact_db"), total, "compact_db", False)
+        End Select
+    End Sub
+
+    ''' <summary>
+    ''' Adds a checked item under node's kind. A size in bytes is shown and, where counted (files
+    ''' and folders), kept in the cell's Tag as "BYNUM&lt;bytes&gt;" and added to resSize; without
+    ''' one the size reads N/A. resKey names the translated text that res holds.
+    ''' </summary>
+    Private Function AddTrace(node As TreeNode, location As String, res As String, Optional bytes As Long = -1, Optional resKey As String = Nothing, Optional counted As Boolean = True) As ListViewItem
+        Dim key = If(node.Tag Is Nothing, node.Name, node.Tag.ToString)
+        Dim i As New Dictionary(Of String, String) From {{"location", location}, {"type.lang", key}}
+        Dim item = tlv.Items.Add(Nosa(key), node.Parent.ImageIndex)
+        item.SubItems.Add(res)
+        If resKey IsNot Nothing Then i.Add("res.lang", resKey)
+        If bytes < 0 Then
+            item.SubItems.Add(Nosa("na"))
+            i.Add("size.lang", "na")
+        Else
+            item.SubItems.Add(IntelligentSize(bytes))
+            If counted Then item.SubItems(2).Tag = "BYNUM" & bytes : resSize += bytes
+        End If
+        item.Tag = i
+        item.ToolTipText = res
+        item.Checked = True
+        Return item
+    End Function
+
+    ''' <summary>Lists each file and folder in dir.</summary>
+    Private Sub ScanFiles(node As TreeNode, dir As String)
+        If Not Directory.Exists(dir) Then Exit Sub
+        For Each p In Directory.GetFileSystemEntries(dir)
+            ScanPath(node, p)
+        Next
+    End Sub
+
+    ''' <summary>Lists a file, or a folder with the size of all its files, where it exists.</summary>
+    Private Sub ScanPath(node As TreeNode, path As String)
+        If File.Exists(path) Then
+            AddTrace(node, "FOF:" & path, path, New FileInfo(path).Length)
+        ElseIf Directory.Exists(path) Then
+            AddTrace(node, "FOF:" & path, path, New DirectoryInfo(path).GetFiles("*", SearchOption.AllDirectories).Sum(Function(f) f.Length))
+        End If
+    End Sub
+
+    ''' <summary>Lists the values of an HKCU key, all of them or those named.</summary>
+    Private Sub ScanRegValues(node As TreeNode, key As String, ParamArray names() As String)
+        Using k = Registry.CurrentUser.OpenSubKey(key.Substring(5))
+            If k Is Nothing Then Exit Sub
+            For Each v In k.GetValueNames
+                If names.Length = 0 OrElse names.Contains(v) Then AddTrace(node, "REG:" & key & "^:*" & v, key & "\" & v)
+            Next
+        End Using
+    End Sub
+
+    ''' <summary>Lists an HKCU key as one item, where it holds values or subkeys.</summary>
+    Private Sub ScanRegKey(node As TreeNode, key As String)
+        Using k = Registry.CurrentUser.OpenSubKey(key.Substring(5))
+            If k Is Nothing Then Exit Sub
+            If k.ValueCount > 0 OrElse k.SubKeyCount > 0 Then AddTrace(node, "REG:" & key, key)
+        End Using
+    End Sub
+
+    ''' <summary>
+    ''' Lists each distinct value of a column of a browser database. A column spec "a&amp;b" reads
+    ''' the concatenation a || b, as Clean deletes it; a ? in where takes value.
+    ''' </summary>
+    Private Sub ScanDb(node As TreeNode, code As String, file As String, table As String, column As String, Optional where As String = "", Optional value As String = Nothing)
+        Dim sqlite As New SQLiteService
+        Select Case code
+            Case "GC" : sqlite.DbFile = gcDataPath & "\" & file
+            Case "ME" : sqlite.DbFile = meDataPath & "\" & file
+            Case "MF" : sqlite.DbFile = mfDataPath & "\" & file
+        End Select
+        If Not IO.File.Exists(sqlite.DbFile) Then Exit Sub
+        sqlite.Connect()
+        Try
+            For Each row As DataRow In sqlite.Query("SELECT DISTINCT " & column.Replace("&", " || ") & " FROM " & table & where, If(value Is Nothing, {}, {value})).Rows
+                If Not IsDBNull(row(0)) Then AddTrace(node, "DBR:" & code & "|" & file & "|" & table & "|" & column & "^:*" & row(0), row(0))
+            Next
+        Finally
+            sqlite.Disconnect()
+        End Try
+    End Sub
+
+    ''' <summary>Lists the web credentials of the Windows vault, as vaultcmd shows them.</summary>
+    Private Sub ScanVault(node As TreeNode)
+        Dim psi As New ProcessStartInfo("vaultcmd", "/listcreds:""Web Credentials"" /all") With {
+            .UseShellExecute = False, .RedirectStandardOutput = True, .CreateNoWindow = True}
+        Dim resource = String.Empty
+        Using p = Process.Start(psi)
+            For Each line In p.StandardOutput.ReadToEnd.Split({vbCr, vbLf}, StringSplitOptions.RemoveEmptyEntries)
+                If line.StartsWith("Resource:") Then resource = line.Substring(9).Trim
+                If line.StartsWith("Identity:") Then AddTrace(node, "NOL:" & resource & "^:*" & line.Substring(9).Trim, resource & " (" & line.Substring(9).Trim & ")")
+            Next
+            p.WaitForExit()
+        End Using
+    End Sub
+
+    ''' <summary>
+    ''' Turns off what the user may not change while a scan ("S") or clean ("C") runs, or turns it
+    ''' back on. During a scan the scan button stays on, as Cancel.
+    ''' </summary>
+    Private Sub SetEnabled(enabled As Boolean, mode As String)
+        ttv.Enabled = enabled
+        tlv.Enabled = enabled
+        bClean.Enabled = enabled
+        bScan.Enabled = enabled OrElse mode = "S"
+        lLang.Enabled = enabled
+        For Each ll In {llRecom, llAll, llNone, llOpenLoc, llPro, llExport}
+            ll.Enabled = enabled
+        Next
+    End Sub
+
+    ''' <summary>
+    ''' True when the browser (GC, ME or MF) isn't running. When it is, the user is asked to let it
+    ''' be closed: Yes closes it and gives True, No gives False.
+    ''' </summary>
+    Private Function CloseBrowser(code As String) As Boolean
+        Dim procs As Process()
+        Select Case code
+            Case "GC" : procs = Process.GetProcessesByName("chrome")
+            Case "ME" : procs = Process.GetProcessesByName("msedge")
+            Case "MF" : procs = Process.GetProcessesByName("firefox")
+        End Select
+        If procs.Length = 0 Then Return True
+        If MsgBox(Nosa("prv." & code.ToLower) & Nosa("close_browser"), MsgBoxStyle.Question + MsgBoxStyle.YesNo, Nothing) <> MsgBoxResult.Yes Then Return False
+        For Each p In procs
+            p.Kill()
+            p.WaitForExit(5000)
+        Next
+        Return True
+    End Function
+
+    ''' <summary>
+    ''' Asks where to save, then writes the list as text: a header of the column titles, then one
+    ''' line per item in list order, kind, resource and size tab-separated.
+    ''' </summary>
+    Private Sub OutputResources()
+        Using sfd As New SaveFileDialog With {.Filter = Nosa("txt_files") & " (*.txt)|*.txt", .FileName = "traces.txt"}
+            If sfd.ShowDialog(Me) <> DialogResult.OK Then Exit Sub
+            Using sw As New StreamWriter(sfd.FileName, False, System.Text.Encoding.UTF8)
+                sw.WriteLine(Nosa("type") & vbTab & Nosa("res") & vbTab & Nosa("size"))
+                For Each item As ListViewItem In tlv.Items
+                    sw.WriteLine(item.Text & vbTab & item.SubItems(1).Text & vbTab & item.SubItems(2).Text)
+                Next
+            End Using
+        End Using
+    End Sub
+
+    ''' <summary>
+    ''' Reads the latest version (first line, such as "1.0.2" for 1.0 build 002) and an optional
+    ''' news line with its link (second and third lines) from u_version. A newer version shows in
+    ''' lNews and opens the update history; otherwise a news line shows with its link. Unless
+    ''' silent, it also says whether a newer version is out, or that the check failed.
+    ''' </summary>
+    Private Sub CheckLatestVer(silent As Boolean)
+        Dim lines() As String, latest As Version = Nothing
+        Try
+            Using wc As New Net.WebClient With {.Encoding = System.Text.Encoding.UTF8}
+                lines = wc.DownloadString(My.Settings.u_version).Split({vbCrLf, vbLf}, StringSplitOptions.None)
+            End Using
+        Catch
+        End Try
+        If lines Is Nothing OrElse Not Version.TryParse(lines(0).Trim, latest) Then
+            If Not silent Then MsgBox(Nosa("check_fail"), MsgBoxStyle.Exclamation, Nothing)
+            Exit Sub
+        End If
+
+        ' This program is version 1.0 build 001, as lVer shows it.
+        If latest > New Version(1, 0, 1) Then
+            lNews.Text = Nosa("new_found") & lines(0).Trim
+            lNews.Tag = "ShowHis"
+            lNews.Visible = True
+            If Not silent Then MsgBox(Nosa("new_avail") & lines(0).Trim, MsgBoxStyle.Information, Nothing)
+        Else
+            If lines.Length > 2 AndAlso lines(1).Trim.Length > 0 Then
+                lNews.Text = lines(1).Trim
+                lNews.Tag = lines(2).Trim
+                lNews.Visible = True
+            End If
+            If Not silent Then MsgBox(Nosa("latest"), MsgBoxStyle.Information, Nothing)
+        End If
+    End Sub
+
 End Class

@@ -1,0 +1,26 @@
+Public Class About
+
+    Private Sub Me_Load(sender As Object, e As System.EventArgs) Handles MyBase.Load
+        If Not startPath Like "*Debug" Then On Error Resume Next
+        ' The texts are taken each time the box opens, so they follow the current language and
+        ' show the name and version as the main window shows them.
+        Dim m = Application.OpenForms.OfType(Of Main).First
+        lName.Text = m.lEFN.Text
+        lVer.Text = m.lVer.Text
+        Text = Nosa("about") & m.lEFN.Text
+        llCompany.Text = Nosa(llCompany.AccessibleDescription)
+        bOK.Text = Nosa(bOK.AccessibleDescription)
+    End Sub
+
+    Private Sub llCompany_LinkClicked(sender As Object, e As System.Windows.Forms.LinkLabelLinkClickedEventArgs) Handles llCompany.LinkClicked
+        If Not startPath Like "*Debug" Then On Error Resume Next
+        Select Case My.Settings.lang
+            Case "de" : OpenRes(My.Settings.u_company_de)
+            Case "fr" : OpenRes(My.Settings.u_company_fr)
+            Case "sc" : OpenRes(My.Settings.u_company_sc)
+            Case "tc" : OpenRes(My.Settings.u_company_tc)
+            Case Else : OpenRes(My.Settings.u_company)
+        End Select
+    End Sub
+
+End Class
