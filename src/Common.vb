@@ -65,9 +65,13 @@ Public Module Common
         Return x.InnerText
     End Function
 
-    ''' <summary>Opens an address, file or folder with the system's handler.</summary>
+    ''' <summary>Opens an address, file or folder with the system's handler: the shell's on Windows, xdg-open elsewhere.</summary>
     Public Sub OpenRes(address As String)
-        Process.Start(address)
+        If Environment.OSVersion.Platform = PlatformID.Win32NT Then
+            Process.Start(address)
+        Else
+            Process.Start("xdg-open", """" & address & """")
+        End If
     End Sub
 
     ''' <summary>A byte count in B, KB, MB or GB, for example 1536 gives "1.5 KB".</summary>

@@ -7,6 +7,15 @@ Imports TSSFL.UIControl
 
 Public Class Main
 
+    Public Sub New()
+        InitializeComponent()
+        ' Mono's ContextMenuStrip(container) leaves the menu out of the container, which SetTheme
+        ' and LoadLangText walk to reach the menus. On Windows the menus are there already.
+        For Each cms In {cmsLangs, cmsHelp, cmsThemes, cmsLeft, cmsRight}
+            components.Add(cms)
+        Next
+    End Sub
+
     ''' <summary>
     ''' Branches are chosen by control name, so renaming a control in the designer silently drops
     ''' its action.

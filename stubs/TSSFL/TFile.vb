@@ -6,10 +6,10 @@ Namespace TSSFL
 
     Public Class TFile
         ''' <summary>
-        ''' Opens a folder with the system's handler.
+        ''' Opens a folder with the system's handler (xdg-open, as Mono's own shell handling fails here).
         ''' </summary>
         Public Shared Sub ExecFileFolder(path As String)
-            Process.Start(path)
+            Process.Start("xdg-open", """" & path & """")
         End Sub
 
         ''' <summary>
