@@ -28,6 +28,16 @@ Module Ui
         Return Directory.CreateDirectory(path).FullName
     End Function
 
+    ''' <summary>Adds a checked item to the list as a scan lists a trace at location, with a size where one is given.</summary>
+    Function AddItem(m As Main, location As String, Optional bytes As Long = -1) As ListViewItem
+        Dim item = m.tlv.Items.Add("Recent documents", 0)
+        item.SubItems.Add(location.Substring(4))
+        item.SubItems.Add(bytes & " B").Tag = "BYNUM" & bytes
+        item.Tag = New Dictionary(Of String, String) From {{"location", location}, {"type.lang", "prv.wma.rd"}}
+        item.Checked = True
+        Return item
+    End Function
+
     ''' <summary>Scans the kinds named, with every other kind unchecked.</summary>
     Sub ScanOnly(m As Main, ParamArray kinds() As String)
         Click(m.tsmiNone)

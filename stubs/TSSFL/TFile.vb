@@ -9,7 +9,7 @@ Namespace TSSFL
         ''' Opens a folder with the system's handler (xdg-open, as Mono's own shell handling fails here).
         ''' </summary>
         Public Shared Sub ExecFileFolder(path As String)
-            Process.Start("xdg-open", """" & path & """")
+            Process.Start("xdg-open", """" & path.Replace("\"c, "/"c) & """")
         End Sub
 
         ''' <summary>
