@@ -48,8 +48,7 @@ Public Module Common
                 relative = line.EndsWith("1")
             ElseIf line.StartsWith("Path=") Then
                 cur = line.Substring(5).Replace("/", "\")
-                If Not relative Then Continue For
-                cur = root & "\Mozilla\Firefox\" & cur
+                If relative Then cur = root & "\Mozilla\Firefox\" & cur
                 If first Is Nothing Then first = cur
             ElseIf line = "Default=1" AndAlso cur IsNot Nothing Then
                 Return cur

@@ -15,7 +15,8 @@ Public Class BrowserTracesTests
         For Each p In {gcDataPath, meDataPath}
             NewFolder(p & "/Cache")
             Db(p & "/History", "CREATE TABLE urls(url)", "INSERT INTO urls VALUES('https://a.example/'),('https://b.example/')",
-               "CREATE TABLE downloads(target_path)", "INSERT INTO downloads VALUES('C:\dl\file.zip')")
+               "CREATE TABLE downloads(target_path)", "INSERT INTO downloads VALUES('C:\dl\file.zip')",
+               "CREATE TABLE pad(x)", "INSERT INTO pad VALUES(zeroblob(100000))", "DELETE FROM pad")
             Db(p & "/Cookies", "CREATE TABLE cookies(host_key)", "INSERT INTO cookies VALUES('.a.example')")
             Db(p & "/Web Data", "CREATE TABLE autofill(value)", "INSERT INTO autofill VALUES('O''Neil'),('Smith')")
             Db(p & "/Login Data", "CREATE TABLE logins(origin_url)", "INSERT INTO logins VALUES('https://login.example/')")
@@ -50,7 +51,7 @@ Public Class BrowserTracesTests
             c.Open()
             Dim r = cmd.ExecuteReader, found As New List(Of String)
             While r.Read
-                found.Add(r.GetString(0))
+                found.Add(CStr(r(0)))
             End While
             Return found.ToArray
         End Using
@@ -105,6 +106,7 @@ Public Class BrowserTracesTests
             Assert.Equal({"x"}, Rows(mfDataPath & "/places.sqlite", "SELECT content FROM moz_annos"))
             Assert.False(File.Exists(gcDataPath & "/Current Session") OrElse Directory.Exists(meDataPath & "/Sessions") OrElse File.Exists(mfDataPath & "/logins.json"))
             Assert.Equal(2, m.tlv.Items.Count)
+            Assert.Equal({"0"}, Rows(meDataPath & "/History", "PRAGMA freelist_count"))
             Dim deadline = Now.AddSeconds(10)
             Do Until File.ReadAllText(vault).Trim = "" OrElse Now > deadline
                 Threading.Thread.Sleep(100)
