@@ -1221,12 +1221,7 @@ Public Class Main
         If name Like "prv.wma.*" Then Exit Sub
 
         ' Browser kinds: GC, ME or MF from the node name, read in that browser's profile folder.
-        Dim code = name.Split("."c)(1).ToUpper, dataPath As String
-        Select Case code
-            Case "GC" : dataPath = gcDataPath
-            Case "ME" : dataPath = meDataPath
-            Case "MF" : dataPath = mfDataPath
-        End Select
+        Dim code = name.Split("."c)(1).ToUpper, dataPath = ProfilePath(code)
         If dataPath Is Nothing Then Exit Sub
         Dim mf = code = "MF"
 
@@ -1337,12 +1332,7 @@ Public Class Main
     ''' the concatenation a || b, as Clean deletes it; a ? in where takes value.
     ''' </summary>
     Private Sub ScanDb(node As TreeNode, code As String, file As String, table As String, column As String, Optional where As String = "", Optional value As String = Nothing)
-        Dim sqlite As New SQLiteService
-        Select Case code
-            Case "GC" : sqlite.DbFile = gcDataPath & "\" & file
-            Case "ME" : sqlite.DbFile = meDataPath & "\" & file
-            Case "MF" : sqlite.DbFile = mfDataPath & "\" & file
-        End Select
+        Dim sqlite As New SQLiteService With {.DbFile = ProfilePath(code) & "\" & file}
         If Not IO.File.Exists(sqlite.DbFile) Then Exit Sub
         sqlite.Connect()
         Try
@@ -1353,6 +1343,16 @@ Public Class Main
             sqlite.Disconnect()
         End Try
     End Sub
+
+    ''' <summary>The profile folder of a browser, GC, ME or MF.</summary>
+    Private Function ProfilePath(code As String) As String
+        Select Case code
+            Case "GC" : Return gcDataPath
+            Case "ME" : Return meDataPath
+            Case "MF" : Return mfDataPath
+        End Select
+        Return Nothing
+    End Function
 
     ''' <summary>Lists the web credentials of the Windows vault, as vaultcmd shows them.</summary>
     Private Sub ScanVault(node As TreeNode)
