@@ -1269,9 +1269,9 @@ Public Class Main
     End Sub
 
     ''' <summary>
-    ''' Adds a checked item under node's kind. A size in bytes is shown and, where counted (files
-    ''' and folders), kept in the cell's Tag as "BYNUM&lt;bytes&gt;" and added to resSize; without
-    ''' one the size reads N/A. resKey names the translated text that res holds.
+    ''' Adds a checked item under node's kind. A size in bytes is shown, kept in the cell's Tag as
+    ''' "BYNUM&lt;bytes&gt;" for sorting and, where counted (files and folders), added to resSize;
+    ''' without one the size reads N/A. resKey names the translated text that res holds.
     ''' </summary>
     Private Function AddTrace(node As TreeNode, location As String, res As String, Optional bytes As Long = -1, Optional resKey As String = Nothing, Optional counted As Boolean = True) As ListViewItem
         Dim key = If(node.Tag Is Nothing, node.Name, node.Tag.ToString)
@@ -1284,7 +1284,8 @@ Public Class Main
             i.Add("size.lang", "na")
         Else
             item.SubItems.Add(IntelligentSize(bytes))
-            If counted Then item.SubItems(2).Tag = "BYNUM" & bytes : resSize += bytes
+            item.SubItems(2).Tag = "BYNUM" & bytes
+            If counted Then resSize += bytes
         End If
         item.Tag = i
         item.ToolTipText = res

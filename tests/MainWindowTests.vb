@@ -15,6 +15,11 @@ Public Class MainWindowTests
 
     <Fact>
     Sub Theme_RecoloursAndIsKeptForTheNextStart()
+        ' No saved settings: the language is never set before the theme switch.
+        For Each f In Directory.GetFiles(Home, "user.config", SearchOption.AllDirectories)
+            File.Delete(f)
+        Next
+        My.MySettings.Default.Reload()
         Using m = NewMain()
             m.Something_Click(m.lThemes, EventArgs.Empty)
             Assert.True(m.tsmiBlue.Checked)
@@ -24,6 +29,7 @@ Public Class MainWindowTests
             Assert.Equal(Color.FromArgb(97, 97, 97), m.tsmiHelp.BackColor)
         End Using
         My.MySettings.Default.Reload()
+        Assert.Equal("en", My.MySettings.Default.lang)
         Using m = NewMain()
             Assert.Equal(Color.FromArgb(79, 79, 79), m.pBottom.BackColor)
             m.Something_Click(m.lThemes, EventArgs.Empty)
@@ -78,18 +84,22 @@ Public Class MainWindowTests
     <Fact>
     Sub Sorting_AlternatesByTheClickedColumn()
         Dim recent = NewFolder(Home & "/.config/Microsoft/Windows/Recent")
-        File.WriteAllText(recent & "/small.lnk", "1")
+        File.WriteAllText(recent & "/small.lnk", New String("x"c, 9))
         File.WriteAllText(recent & "/large.lnk", New String("x"c, 2000))
+        ' 32 KB of databases to compact: its text sorts before "9 B", its bytes after.
+        Dim history = NewFolder(gcDataPath) & "/History"
+        File.WriteAllText(history, New String("x"c, 32768))
         Using m = NewMain()
-            ScanOnly(m, "prv.wma.rd")
+            ScanOnly(m, "prv.wma.rd", "prv.gc.cd")
             Raise(m, "tlv_ColumnClick", m.tlv, New ColumnClickEventArgs(2))
             Assert.Equal("Size ▲", m.chSize.Text)
-            Assert.EndsWith("small.lnk", m.tlv.Items(0).SubItems(1).Text)
+            Assert.Equal({"9 B", "1.95 KB", "32 KB"}, m.tlv.Items.Cast(Of ListViewItem).Select(Function(i) i.SubItems(2).Text))
             Raise(m, "tlv_ColumnClick", m.tlv, New ColumnClickEventArgs(2))
             Assert.Equal("Size ▼", m.chSize.Text)
-            Assert.EndsWith("large.lnk", m.tlv.Items(0).SubItems(1).Text)
+            Assert.Equal({"32 KB", "1.95 KB", "9 B"}, m.tlv.Items.Cast(Of ListViewItem).Select(Function(i) i.SubItems(2).Text))
         End Using
         Directory.Delete(recent, True)
+        File.Delete(history)
     End Sub
 
     <Fact>

@@ -28,6 +28,13 @@ Namespace My
             End Set
         End Property
 
+        ' Mono's Save writes a user-scoped setting that still holds its default value (never set, never
+        ' read from the saved file) as an empty string. Setting both to their own values before each save
+        ' has them written as they are.
+        Private Sub MySettings_SettingsSaving(sender As Object, e As Global.System.ComponentModel.CancelEventArgs) Handles MyBase.SettingsSaving
+            lang = lang : theme = theme
+        End Sub
+
         <Global.System.Configuration.ApplicationScopedSetting(), Global.System.Configuration.DefaultSettingValue("https://example.com/help")>
         Public ReadOnly Property u_usage As String
             Get
