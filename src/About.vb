@@ -14,13 +14,7 @@ Public Class About
 
     Private Sub llCompany_LinkClicked(sender As Object, e As System.Windows.Forms.LinkLabelLinkClickedEventArgs) Handles llCompany.LinkClicked
         If Not startPath Like "*Debug" Then On Error Resume Next
-        Select Case My.Settings.lang
-            Case "de" : OpenRes(My.Settings.u_company_de)
-            Case "fr" : OpenRes(My.Settings.u_company_fr)
-            Case "sc" : OpenRes(My.Settings.u_company_sc)
-            Case "tc" : OpenRes(My.Settings.u_company_tc)
-            Case Else : OpenRes(My.Settings.u_company)
-        End Select
+        Application.OpenForms.OfType(Of Main).First.OpenCompanyHome()
     End Sub
 
 End Class

@@ -65,13 +65,7 @@ Public Class Main
                 End Select
             Case "lCompLogo"
                 If bScan.Tag.ToString = "S" OrElse bClean.Tag.ToString = "C" Then Exit Sub
-                Select Case My.Settings.lang
-                    Case "de" : OpenRes(My.Settings.u_company_de)
-                    Case "fr" : OpenRes(My.Settings.u_company_fr)
-                    Case "sc" : OpenRes(My.Settings.u_company_sc)
-                    Case "tc" : OpenRes(My.Settings.u_company_tc)
-                    Case Else : OpenRes(My.Settings.u_company)
-                End Select
+                OpenCompanyHome()
             Case "lThemes"
                 ' The menu opens under the label, and the check marks are reset from the saved
                 ' theme each time.
@@ -98,6 +92,17 @@ Public Class Main
                 cmsHelp.Show(lMenu, 0, lMenu.Height)
         End Select
 
+    End Sub
+
+    ''' <summary>Opens the company homepage in the interface language: the company logo and About's link.</summary>
+    Friend Sub OpenCompanyHome()
+        Select Case My.Settings.lang
+            Case "de" : OpenRes(My.Settings.u_company_de)
+            Case "fr" : OpenRes(My.Settings.u_company_fr)
+            Case "sc" : OpenRes(My.Settings.u_company_sc)
+            Case "tc" : OpenRes(My.Settings.u_company_tc)
+            Case Else : OpenRes(My.Settings.u_company)
+        End Select
     End Sub
 
     Private Sub Me_FormClosing(sender As Object, e As System.Windows.Forms.FormClosingEventArgs) Handles Me.FormClosing
