@@ -805,12 +805,14 @@ Public Class Main
         SetEnabled(False, "C")
 
         Dim stime = Now
-        ' This starts at the checked count and is reduced only for files or folders that survive
-        ' deletion, so registry, NOL: and DBR: items always count as cleaned.
+        ' This starts at the checked count and is reduced for files or folders that survive
+        ' deletion and for registry keys and database rows whose delete fails, so only NOL: items
+        ' always count as cleaned.
         Dim fCount = tlv.CheckedItems.Count
 
         Dim sqlite As New SQLiteService
         Dim sqliteHasData As New Dictionary(Of String, List(Of String))
+        Dim sqliteItems As New Dictionary(Of String, List(Of ListViewItem))
 
         resSize = 0
         lDescProg.Text = Nosa("clean_prv")
@@ -824,6 +826,7 @@ Public Class Main
             ' database row. Any other prefix is left untouched.
             Select Case i("location").Substring(0, 4)
                 Case "REG:"
+                    Err.Clear()
                     ' REG: format is "HIVE\subkey", optionally followed by "^:*" and value names
                     ' joined by "$VN$", or by "*" for all values. For example,
                     ' "REG:HKCU\Software\X^:*a$VN$b" deletes values a and b of HKCU\Software\X.
@@ -861,6 +864,9 @@ Public Class Main
                     End If
                     hKey.Close()
 
+                    ' A failed delete, such as a denied or missing key, is not counted and stays
+                    ' in the list still checked, as a file that survives deletion does.
+                    If Err.Number <> 0 Then fCount -= 1 : Exit Select
                     tlv.Items.Remove(item)
                 Case "FOF:"
                     fName = i("location").Replace("FOF:", "")
@@ -920,13 +926,13 @@ Public Class Main
                     End Select
                     tlv.Items.Remove(item)
                 Case "DBR:"
-                    ' Location is "<group>^:*<value>". Rows are not deleted here. Values are
-                    ' collected per group so each file, table and column gets a single DELETE
-                    ' after the loop.
+                    ' Location is "<group>^:*<value>". Rows are not deleted here. Values and
+                    ' their items are collected per group so each file, table and column gets a
+                    ' single DELETE after the loop, and the items leave the list once it succeeds.
                     Dim loc = Split(i("location"), "^:*")
-                    If Not sqliteHasData.ContainsKey(loc(0)) Then sqliteHasData.Add(loc(0), New List(Of String))
+                    If Not sqliteHasData.ContainsKey(loc(0)) Then sqliteHasData.Add(loc(0), New List(Of String)) : sqliteItems.Add(loc(0), New List(Of ListViewItem))
                     sqliteHasData(loc(0)).Add(loc(1))
-                    tlv.Items.Remove(item)
+                    sqliteItems(loc(0)).Add(item)
             End Select
 
             prog += 1
@@ -956,6 +962,7 @@ Public Class Main
                 Case "DBR:ME" : sqlite.DbFile = meDataPath & "\" & data(1)
             End Select
 
+            Err.Clear()
             sqlite.Connect()
 
             ' A column spec such as "host&path" becomes "host || path". The stored values must
@@ -974,6 +981,14 @@ Public Class Main
             sqlite.Modify("DELETE FROM " & data(2) & " WHERE " & _
                           data(3) & " IN(" & fName & ")")
             sqlite.Disconnect()
+            ' Rows that could not be deleted, for example from a locked file, stay checked.
+            If Err.Number <> 0 Then
+                fCount -= sqliteItems(kvp.Key).Count
+            Else
+                For Each it In sqliteItems(kvp.Key)
+                    tlv.Items.Remove(it)
+                Next
+            End If
 
             Application.DoEvents()
         Next
@@ -987,7 +1002,7 @@ Public Class Main
         lDescProg.Text = Nosa("done")
 
         My.Computer.Audio.Play(startPath & "\sounds\finished.wav")
-        ' Items still checked here are the files or folders that could not be removed.
+        ' Items still checked here are the traces that could not be removed.
         If tlv.CheckedItems.Count > 0 Then MsgBox(Nosa("clean_reasons") & vbCrLf & Nosa("del_reasons"), MsgBoxStyle.Information, Nothing)
     End Sub
 
@@ -1004,7 +1019,7 @@ Public Class Main
 
             If tlv.SelectedItems.Count < 1 AndAlso Not ctrl.Name = "llExport" Then MsgBox(Nosa("sel_item"), MsgBoxStyle.Information, Nothing) : Exit Sub
 
-            i = CType(tlv.SelectedItems(0).Tag, Dictionary(Of String, String))
+            If tlv.SelectedItems.Count > 0 Then i = CType(tlv.SelectedItems(0).Tag, Dictionary(Of String, String))
         End If
 
         Select Case CType(sender, Control).Name

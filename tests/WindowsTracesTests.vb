@@ -72,10 +72,11 @@ Public Class WindowsTracesTests
     Sub Clean_KeepsCheckedWhatCannotBeRemovedAndSaysWhy()
         Using m = NewMain()
             AddItem(m, "FOF:/proc/1/status", 1)
+            AddItem(m, "REG:HKCU\Software\NoSuchKey")
             Assert.Equal({"App|Some items could not be removed and stay checked." & vbCrLf &
                           "A running program may be using them, or you may lack the right to delete them."},
                          Answer(DialogResult.OK, Sub() m.bClean.PerformClick()))
-            Assert.True(m.tlv.Items(0).Checked)
+            Assert.Equal({True, True}, m.tlv.Items.Cast(Of ListViewItem).Select(Function(i) i.Checked))
             Assert.StartsWith("Cleaned: 0 B, 0 items", m.lSum.Text)
         End Using
     End Sub
