@@ -94,7 +94,7 @@ Public Class Main
 
     End Sub
 
-    ''' <summary>Opens the company homepage in the interface language: the company logo and About's link.</summary>
+    ''' <summary>Opens the company homepage in the interface language: the company logo, the help menu's entry and About's link.</summary>
     Friend Sub OpenCompanyHome()
         Select Case My.Settings.lang
             Case "de" : OpenRes(My.Settings.u_company_de)
@@ -476,13 +476,7 @@ Public Class Main
                     Case Else : OpenRes(My.Settings.u_free)
                 End Select
             Case "tsmiCHome"
-                Select Case My.Settings.lang
-                    Case "de" : OpenRes(My.Settings.u_company_de)
-                    Case "fr" : OpenRes(My.Settings.u_company_fr)
-                    Case "sc" : OpenRes(My.Settings.u_company_sc)
-                    Case "tc" : OpenRes(My.Settings.u_company_tc)
-                    Case Else : OpenRes(My.Settings.u_company)
-                End Select
+                OpenCompanyHome()
             Case "tsmiTrans"
                 OpenRes(My.Settings.u_translate)
             Case "tsmiCheckVersion"
