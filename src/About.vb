@@ -7,9 +7,9 @@ Public Class About
         Dim m = Application.OpenForms.OfType(Of Main).First
         lName.Text = m.lEFN.Text
         lVer.Text = m.lVer.Text
-        Text = Nosa("about") & m.lEFN.Text
-        llCompany.Text = Nosa(llCompany.AccessibleDescription)
-        bOK.Text = Nosa(bOK.AccessibleDescription)
+        Text = LangText("about") & m.lEFN.Text
+        llCompany.Text = LangText(llCompany.AccessibleDescription)
+        bOK.Text = LangText(bOK.AccessibleDescription)
     End Sub
 
     Private Sub llCompany_LinkClicked(sender As Object, e As System.Windows.Forms.LinkLabelLinkClickedEventArgs) Handles llCompany.LinkClicked

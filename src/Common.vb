@@ -58,7 +58,7 @@ Public Module Common
     End Function
 
     ''' <summary>The text of key in the current language; the key itself when the language lacks it.</summary>
-    Public Function Nosa(key As String) As String
+    Public Function LangText(key As String) As String
         Dim x = xeL(key)
         If x Is Nothing Then Return key
         Return x.InnerText
@@ -83,9 +83,9 @@ Public Module Common
 
     ''' <summary>A time span in seconds with its units, for example 125 gives "2 min 5 s" in English.</summary>
     Public Function GetTimeWithUnit(seconds As Long) As String
-        If seconds < 60 Then Return seconds & Nosa("second")
-        If seconds < 3600 Then Return seconds \ 60 & Nosa("minute") & " " & seconds Mod 60 & Nosa("second")
-        Return seconds \ 3600 & Nosa("hour") & " " & seconds Mod 3600 \ 60 & Nosa("minute")
+        If seconds < 60 Then Return seconds & LangText("second")
+        If seconds < 3600 Then Return seconds \ 60 & LangText("minute") & " " & seconds Mod 60 & LangText("second")
+        Return seconds \ 3600 & LangText("hour") & " " & seconds Mod 3600 \ 60 & LangText("minute")
     End Function
 
     ''' <summary>Shows text in the form's wait label, centred, with the wait cursor.</summary>

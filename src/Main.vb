@@ -109,7 +109,7 @@ Public Class Main
         If Not startPath Like "*Debug" Then On Error Resume Next
         If bScan.Tag.ToString = "S" OrElse bClean.Tag.ToString = "C" Then
             ' Any answer other than Yes keeps the form open during a scan or clean.
-            If MsgBox(Nosa("working"), MsgBoxStyle.Question + MsgBoxStyle.YesNoCancel, Nothing) <> MsgBoxResult.Yes Then e.Cancel = True : Exit Sub
+            If MsgBox(LangText("working"), MsgBoxStyle.Question + MsgBoxStyle.YesNoCancel, Nothing) <> MsgBoxResult.Yes Then e.Cancel = True : Exit Sub
         End If
     End Sub
 
@@ -152,7 +152,7 @@ Public Class Main
             ' The translate entry is matched by its translated text, so it only matches while the
             ' menu was built in the current language. The language code stays the same, so nothing
             ' is reloaded.
-            Case Nosa("translate")
+            Case LangText("translate")
                 OpenRes(My.Settings.u_translate)
         End Select
         ' The settings are saved even when the language did not change.
@@ -170,7 +170,7 @@ Public Class Main
     Sub LoadLangText()
         If Not startPath Like "*Debug" Then On Error Resume Next
 
-        lVer.Text = Nosa("version") & "1.0 (" & Nosa("build") & "001)"
+        lVer.Text = LangText("version") & "1.0 (" & LangText("build") & "001)"
 
         Dim c As Control, cm As ContextMenuStrip, tsmi As ToolStripMenuItem
 
@@ -179,18 +179,18 @@ Public Class Main
             ' Only direct children and children of direct Panel children are covered. The tree,
             ' list and menus are handled separately below.
             If c.AccessibleDescription IsNot Nothing Then
-                If c.AccessibleDescription.Length > 0 Then c.Text = Nosa(c.AccessibleDescription)
+                If c.AccessibleDescription.Length > 0 Then c.Text = LangText(c.AccessibleDescription)
             End If
             If c.AccessibleName IsNot Nothing Then
-                If c.AccessibleName.Length > 0 Then tt.SetToolTip(c, Nosa(c.AccessibleName))
+                If c.AccessibleName.Length > 0 Then tt.SetToolTip(c, LangText(c.AccessibleName))
             End If
             If TypeOf c Is Panel Then
                 For Each cc As Control In c.Controls
                     If cc.AccessibleDescription IsNot Nothing Then
-                        If cc.AccessibleDescription.Length > 0 Then cc.Text = Nosa(cc.AccessibleDescription)
+                        If cc.AccessibleDescription.Length > 0 Then cc.Text = LangText(cc.AccessibleDescription)
                     End If
                     If cc.AccessibleName IsNot Nothing Then
-                        If cc.AccessibleName.Length > 0 Then tt.SetToolTip(cc, Nosa(cc.AccessibleName))
+                        If cc.AccessibleName.Length > 0 Then tt.SetToolTip(cc, LangText(cc.AccessibleName))
                     End If
                 Next
             End If
@@ -205,25 +205,25 @@ Public Class Main
                     If TypeOf kk Is ToolStripMenuItem Then
                         tsmi = CType(kk, ToolStripMenuItem)
                         If tsmi.AccessibleDescription IsNot Nothing Then
-                            If tsmi.AccessibleDescription.Length > 0 Then tsmi.Text = Nosa(tsmi.AccessibleDescription)
+                            If tsmi.AccessibleDescription.Length > 0 Then tsmi.Text = LangText(tsmi.AccessibleDescription)
                         End If
                     End If
                 Next
             End If
         Next
 
-        tsmiAbout.Text = Nosa("about") & "WinExt Privacy Protector"
+        tsmiAbout.Text = LangText("about") & "WinExt Privacy Protector"
 
         'Treeview
         For Each n As TreeNode In ttv.Nodes
-            n.Text = Nosa(n.Name)
+            n.Text = LangText(n.Name)
             For Each nn As TreeNode In n.Nodes
                 ' Browser child nodes keep their translation key in Tag because their names carry
                 ' a browser prefix.
                 If nn.Tag Is Nothing Then
-                    nn.Text = Nosa(nn.Name)
+                    nn.Text = LangText(nn.Name)
                 Else
-                    nn.Text = Nosa(nn.Tag.ToString)
+                    nn.Text = LangText(nn.Tag.ToString)
                 End If
             Next
         Next
@@ -235,13 +235,13 @@ Public Class Main
             ' Items store translation keys under "type.lang", "res.lang" and "size.lang". Cells
             ' without a key keep their text.
             Dim it = CType(item.Tag, Dictionary(Of String, String))
-            If it.ContainsKey("type.lang") Then item.Text = Nosa(it("type.lang"))
-            If it.ContainsKey("res.lang") Then item.SubItems(1).Text = Nosa(it("res.lang"))
-            If it.ContainsKey("size.lang") Then item.SubItems(2).Text = Nosa(it("size.lang"))
+            If it.ContainsKey("type.lang") Then item.Text = LangText(it("type.lang"))
+            If it.ContainsKey("res.lang") Then item.SubItems(1).Text = LangText(it("res.lang"))
+            If it.ContainsKey("size.lang") Then item.SubItems(2).Text = LangText(it("size.lang"))
         Next
-        chType.Text = Nosa("type")
-        chRes.Text = Nosa("res")
-        chSize.Text = Nosa("size")
+        chType.Text = LangText("type")
+        chRes.Text = LangText("res")
+        chSize.Text = LangText("size")
         tlv.EndUpdate()
 
         'Summary
@@ -249,17 +249,17 @@ Public Class Main
             ' Summary text is rebuilt from the Tag written by the scan or clean, "S|..." or
             ' "C|...".
             If lSum.Tag.ToString.Split("|")(0) = "S" Then
-                lSum.Text = Nosa("found2") & IntelligentSize(lSum.Tag.ToString.Split("|")(1)) & ", " & _
-                    Format(CInt(lSum.Tag.ToString.Split("|")(2)), "#,0") & " " & Nosa("ress") & " - " & Nosa("spent2") & GetTimeWithUnit(lSum.Tag.ToString.Split("|")(3))
+                lSum.Text = LangText("found2") & IntelligentSize(lSum.Tag.ToString.Split("|")(1)) & ", " & _
+                    Format(CInt(lSum.Tag.ToString.Split("|")(2)), "#,0") & " " & LangText("ress") & " - " & LangText("spent2") & GetTimeWithUnit(lSum.Tag.ToString.Split("|")(3))
             ElseIf lSum.Tag.ToString.Split("|")(0) = "C" Then
-                lSum.Text = Nosa("cleaned") & IntelligentSize(lSum.Tag.ToString.Split("|")(1)) & ", " & _
-                    Format(CInt(lSum.Tag.ToString.Split("|")(2)), "#,0") & " " & Nosa("ress") & " - " & Nosa("spent2") & GetTimeWithUnit(lSum.Tag.ToString.Split("|")(3))
+                lSum.Text = LangText("cleaned") & IntelligentSize(lSum.Tag.ToString.Split("|")(1)) & ", " & _
+                    Format(CInt(lSum.Tag.ToString.Split("|")(2)), "#,0") & " " & LangText("ress") & " - " & LangText("spent2") & GetTimeWithUnit(lSum.Tag.ToString.Split("|")(3))
             End If
         End If
 
         'Recalculate positions
-        lWinExt.Text = "# " & Nosa(lWinExt.AccessibleDescription) & " #"
-        lDonate.Text = "# " & Nosa(lDonate.AccessibleDescription) & " #"
+        lWinExt.Text = "# " & LangText(lWinExt.AccessibleDescription) & " #"
+        lDonate.Text = "# " & LangText(lDonate.AccessibleDescription) & " #"
         ' The labels auto-size to their new text, so they are re-aligned 9 pixels left of the
         ' themes button.
         lWinExt.Left = lThemes.Left - 9 - lWinExt.Width
@@ -283,7 +283,7 @@ Public Class Main
             .Items.Add("繁體中文")
             ' Adding "-" produces a separator. The TypeOf checks below skip it.
             .Items.Add("-")
-            .Items.Add(Nosa("translate"))
+            .Items.Add(LangText("translate"))
         End With
 
         For Each kk In cmsLangs.Items
@@ -480,7 +480,7 @@ Public Class Main
             Case "tsmiTrans"
                 OpenRes(My.Settings.u_translate)
             Case "tsmiCheckVersion"
-                WaitPrompt(Nosa("checking_new"), Me, lProgress)
+                WaitPrompt(LangText("checking_new"), Me, lProgress)
                 CheckLatestVer(False)
                 AfterPrompt(Me, lProgress)
             Case "tsmiRecommend"
@@ -525,38 +525,38 @@ Public Class Main
             Dim tn As TreeNode
 
             ' The arguments are key, text, image index and selected image index.
-            tn = ttv.Nodes.Add("prv.wma", Nosa("prv.wma"), 0, 0)
-            tn.Nodes.Add("prv.wma.rd", Nosa("prv.wma.rd"), 4, 4)
-            tn.Nodes.Add("prv.wma.rhsm", Nosa("prv.wma.rhsm"), 4, 4)
-            tn.Nodes.Add("prv.wma.sh", Nosa("prv.wma.sh"), 4, 4)
-            tn.Nodes.Add("prv.wma.osh", Nosa("prv.wma.osh"), 4, 4)
-            tn.Nodes.Add("prv.wma.mc", Nosa("prv.wma.mc"), 4, 4)
-            tn.Nodes.Add("prv.wma.suf", Nosa("prv.wma.suf"), 4, 4)
-            tn.Nodes.Add("prv.wma.oem", Nosa("prv.wma.oem"), 4, 4)
-            tn.Nodes.Add("prv.wma.ge", Nosa("prv.wma.ge"), 4, 4)
-            tn.Nodes.Add("prv.wma.mch", Nosa("prv.wma.mch"), 4, 4)
-            tn.Nodes.Add("prv.wma.o", Nosa("prv.wma.o"), 4, 4)
-            tn.Nodes.Add("prv.wma.wd", Nosa("prv.wma.wd"), 4, 4)
-            tn.Nodes.Add("prv.wma.n", Nosa("prv.wma.n"), 4, 4)
-            tn.Nodes.Add("prv.wma.p", Nosa("prv.wma.p"), 4, 4)
-            tn.Nodes.Add("prv.wma.wp", Nosa("prv.wma.wp"), 4, 4)
-            tn.Nodes.Add("prv.wma.re", Nosa("prv.wma.re"), 4, 4)
-            tn.Nodes.Add("prv.wma.rdt", Nosa("prv.wma.rdt"), 4, 4)
-            tn.Nodes.Add("prv.wma.m", Nosa("prv.wma.m"), 4, 4)
+            tn = ttv.Nodes.Add("prv.wma", LangText("prv.wma"), 0, 0)
+            tn.Nodes.Add("prv.wma.rd", LangText("prv.wma.rd"), 4, 4)
+            tn.Nodes.Add("prv.wma.rhsm", LangText("prv.wma.rhsm"), 4, 4)
+            tn.Nodes.Add("prv.wma.sh", LangText("prv.wma.sh"), 4, 4)
+            tn.Nodes.Add("prv.wma.osh", LangText("prv.wma.osh"), 4, 4)
+            tn.Nodes.Add("prv.wma.mc", LangText("prv.wma.mc"), 4, 4)
+            tn.Nodes.Add("prv.wma.suf", LangText("prv.wma.suf"), 4, 4)
+            tn.Nodes.Add("prv.wma.oem", LangText("prv.wma.oem"), 4, 4)
+            tn.Nodes.Add("prv.wma.ge", LangText("prv.wma.ge"), 4, 4)
+            tn.Nodes.Add("prv.wma.mch", LangText("prv.wma.mch"), 4, 4)
+            tn.Nodes.Add("prv.wma.o", LangText("prv.wma.o"), 4, 4)
+            tn.Nodes.Add("prv.wma.wd", LangText("prv.wma.wd"), 4, 4)
+            tn.Nodes.Add("prv.wma.n", LangText("prv.wma.n"), 4, 4)
+            tn.Nodes.Add("prv.wma.p", LangText("prv.wma.p"), 4, 4)
+            tn.Nodes.Add("prv.wma.wp", LangText("prv.wma.wp"), 4, 4)
+            tn.Nodes.Add("prv.wma.re", LangText("prv.wma.re"), 4, 4)
+            tn.Nodes.Add("prv.wma.rdt", LangText("prv.wma.rdt"), 4, 4)
+            tn.Nodes.Add("prv.wma.m", LangText("prv.wma.m"), 4, 4)
 
             tn.Checked = True
 
-            tn = ttv.Nodes.Add("prv.gc", Nosa("prv.gc"), 1, 1)
+            tn = ttv.Nodes.Add("prv.gc", LangText("prv.gc"), 1, 1)
             ' Child names carry a browser prefix so ttv.Nodes(...).Nodes(...) lookups are unique.
             ' Tag holds the shared translation key that LoadLangText uses.
-            tn.Nodes.Add("prv.gc.bh", Nosa("prv.bh"), 4, 4).Tag = "prv.bh"
-            tn.Nodes.Add("prv.gc.dh", Nosa("prv.dh"), 4, 4).Tag = "prv.dh"
-            tn.Nodes.Add("prv.gc.c", Nosa("prv.c"), 4, 4).Tag = "prv.c"
-            tn.Nodes.Add("prv.gc.cdf", Nosa("prv.cdf"), 4, 4).Tag = "prv.cdf"
-            tn.Nodes.Add("prv.gc.sp", Nosa("prv.sp"), 4, 4).Tag = "prv.sp"
-            tn.Nodes.Add("prv.gc.afd", Nosa("prv.afd"), 4, 4).Tag = "prv.afd"
-            tn.Nodes.Add("prv.gc.s", Nosa("prv.s"), 4, 4).Tag = "prv.s"
-            tn.Nodes.Add("prv.gc.cd", Nosa("prv.cd"), 4, 4).Tag = "prv.cd"
+            tn.Nodes.Add("prv.gc.bh", LangText("prv.bh"), 4, 4).Tag = "prv.bh"
+            tn.Nodes.Add("prv.gc.dh", LangText("prv.dh"), 4, 4).Tag = "prv.dh"
+            tn.Nodes.Add("prv.gc.c", LangText("prv.c"), 4, 4).Tag = "prv.c"
+            tn.Nodes.Add("prv.gc.cdf", LangText("prv.cdf"), 4, 4).Tag = "prv.cdf"
+            tn.Nodes.Add("prv.gc.sp", LangText("prv.sp"), 4, 4).Tag = "prv.sp"
+            tn.Nodes.Add("prv.gc.afd", LangText("prv.afd"), 4, 4).Tag = "prv.afd"
+            tn.Nodes.Add("prv.gc.s", LangText("prv.s"), 4, 4).Tag = "prv.s"
+            tn.Nodes.Add("prv.gc.cd", LangText("prv.cd"), 4, 4).Tag = "prv.cd"
 
             For Each tnn As TreeNode In tn.Nodes
                 ' The default selection is history, downloads, cookies and cache-like data.
@@ -564,29 +564,29 @@ Public Class Main
                 If General.InStrings(tnn.Name, "prv.gc.bh", "prv.gc.dh", "prv.gc.c", "prv.gc.cdf") Then tnn.Checked = True
             Next
 
-            tn = ttv.Nodes.Add("prv.me", Nosa("prv.me"), 2, 2)
-            tn.Nodes.Add("prv.me.bh", Nosa("prv.bh"), 4, 4).Tag = "prv.bh"
-            tn.Nodes.Add("prv.me.dh", Nosa("prv.dh"), 4, 4).Tag = "prv.dh"
-            tn.Nodes.Add("prv.me.c", Nosa("prv.c"), 4, 4).Tag = "prv.c"
-            tn.Nodes.Add("prv.me.cdf", Nosa("prv.cdf"), 4, 4).Tag = "prv.cdf"
-            tn.Nodes.Add("prv.me.sp", Nosa("prv.sp"), 4, 4).Tag = "prv.sp"
-            tn.Nodes.Add("prv.me.afd", Nosa("prv.afd"), 4, 4).Tag = "prv.afd"
-            tn.Nodes.Add("prv.me.s", Nosa("prv.s"), 4, 4).Tag = "prv.s"
-            tn.Nodes.Add("prv.me.cd", Nosa("prv.cd"), 4, 4).Tag = "prv.cd"
+            tn = ttv.Nodes.Add("prv.me", LangText("prv.me"), 2, 2)
+            tn.Nodes.Add("prv.me.bh", LangText("prv.bh"), 4, 4).Tag = "prv.bh"
+            tn.Nodes.Add("prv.me.dh", LangText("prv.dh"), 4, 4).Tag = "prv.dh"
+            tn.Nodes.Add("prv.me.c", LangText("prv.c"), 4, 4).Tag = "prv.c"
+            tn.Nodes.Add("prv.me.cdf", LangText("prv.cdf"), 4, 4).Tag = "prv.cdf"
+            tn.Nodes.Add("prv.me.sp", LangText("prv.sp"), 4, 4).Tag = "prv.sp"
+            tn.Nodes.Add("prv.me.afd", LangText("prv.afd"), 4, 4).Tag = "prv.afd"
+            tn.Nodes.Add("prv.me.s", LangText("prv.s"), 4, 4).Tag = "prv.s"
+            tn.Nodes.Add("prv.me.cd", LangText("prv.cd"), 4, 4).Tag = "prv.cd"
 
             For Each tnn As TreeNode In tn.Nodes
                 If General.InStrings(tnn.Name, "prv.me.bh", "prv.me.dh", "prv.me.c", "prv.me.cdf") Then tnn.Checked = True
             Next
 
-            tn = ttv.Nodes.Add("prv.mf", Nosa("prv.mf"), 3, 3)
-            tn.Nodes.Add("prv.mf.bh", Nosa("prv.bh"), 4, 4).Tag = "prv.bh"
-            tn.Nodes.Add("prv.mf.dh", Nosa("prv.dh"), 4, 4).Tag = "prv.dh"
-            tn.Nodes.Add("prv.mf.c", Nosa("prv.c"), 4, 4).Tag = "prv.c"
-            tn.Nodes.Add("prv.mf.cdf", Nosa("prv.cdf"), 4, 4).Tag = "prv.cdf"
-            tn.Nodes.Add("prv.mf.sp", Nosa("prv.sp"), 4, 4).Tag = "prv.sp"
-            tn.Nodes.Add("prv.mf.afd", Nosa("prv.afd"), 4, 4).Tag = "prv.afd"
-            tn.Nodes.Add("prv.mf.s", Nosa("prv.s"), 4, 4).Tag = "prv.s"
-            tn.Nodes.Add("prv.mf.cd", Nosa("prv.cd"), 4, 4).Tag = "prv.cd"
+            tn = ttv.Nodes.Add("prv.mf", LangText("prv.mf"), 3, 3)
+            tn.Nodes.Add("prv.mf.bh", LangText("prv.bh"), 4, 4).Tag = "prv.bh"
+            tn.Nodes.Add("prv.mf.dh", LangText("prv.dh"), 4, 4).Tag = "prv.dh"
+            tn.Nodes.Add("prv.mf.c", LangText("prv.c"), 4, 4).Tag = "prv.c"
+            tn.Nodes.Add("prv.mf.cdf", LangText("prv.cdf"), 4, 4).Tag = "prv.cdf"
+            tn.Nodes.Add("prv.mf.sp", LangText("prv.sp"), 4, 4).Tag = "prv.sp"
+            tn.Nodes.Add("prv.mf.afd", LangText("prv.afd"), 4, 4).Tag = "prv.afd"
+            tn.Nodes.Add("prv.mf.s", LangText("prv.s"), 4, 4).Tag = "prv.s"
+            tn.Nodes.Add("prv.mf.cd", LangText("prv.cd"), 4, 4).Tag = "prv.cd"
 
             For Each tnn As TreeNode In tn.Nodes
                 If General.InStrings(tnn.Name, "prv.mf.bh", "prv.mf.dh", "prv.mf.c", "prv.mf.cdf") Then tnn.Checked = True
@@ -664,7 +664,7 @@ Public Class Main
             Next
         Next
 
-        If chkFound = False Then MsgBox(Nosa("check_one_item"), MsgBoxStyle.Information) : Exit Sub
+        If chkFound = False Then MsgBox(LangText("check_one_item"), MsgBoxStyle.Information) : Exit Sub
 
         If ttv.Nodes("prv.gc").Nodes("prv.gc.c").Checked OrElse _
                 ttv.Nodes("prv.gc").Nodes("prv.gc.bh").Checked OrElse _
@@ -703,8 +703,8 @@ Public Class Main
         ' Tag "S" marks a scan in progress. A click on the button then means cancel, and F5 does
         ' the same through PerformClick.
         bScan.Tag = "S"
-        bScan.Text = Nosa("cancel")
-        tt.SetToolTip(bScan, Nosa("cancel_tip"))
+        bScan.Text = LangText("cancel")
+        tt.SetToolTip(bScan, LangText("cancel_tip"))
 
 
         resSize = 0
@@ -740,17 +740,17 @@ Public Class Main
 
         tlv.Sort()
 
-        lSum.Text = Nosa("found2") & IntelligentSize(resSize) & ", " & Format(tlv.Items.Count, "#,0") & " " & Nosa("ress") & " - " & _
-            Nosa("spent2") & GetTimeWithUnit(DateDiff(DateInterval.Second, stime, Now))
+        lSum.Text = LangText("found2") & IntelligentSize(resSize) & ", " & Format(tlv.Items.Count, "#,0") & " " & LangText("ress") & " - " & _
+            LangText("spent2") & GetTimeWithUnit(DateDiff(DateInterval.Second, stime, Now))
         ' Tag format "S|bytes|count|seconds", for example "S|1048576|12|3". LoadLangText rebuilds
         ' the summary from it after a language change.
         lSum.Tag = "S|" & resSize & "|" & tlv.Items.Count & "|" & DateDiff(DateInterval.Second, stime, Now)
         lSum.ForeColor = Color.FromArgb(243, 82, 37)
 
-        lDescProg.Text = Nosa("done")
+        lDescProg.Text = LangText("done")
         bScan.Tag = "F"
-        bScan.Text = Nosa("scan")
-        tt.SetToolTip(bScan, Nosa("scan_tip"))
+        bScan.Text = LangText("scan")
+        tt.SetToolTip(bScan, LangText("scan_tip"))
         ' The flag must be reset, or the next scan would stop at once.
         canceled = False
         SetEnabled(True, "S")
@@ -761,10 +761,10 @@ Public Class Main
     Private Sub bClean_Click(sender As Object, e As System.EventArgs) Handles bClean.Click
         If Not startPath Like "*Debug" Then On Error Resume Next
         If tlv.Items.Count < 1 Then
-            MsgBox(Nosa("no_data"), MsgBoxStyle.Information, Nothing)
+            MsgBox(LangText("no_data"), MsgBoxStyle.Information, Nothing)
             Exit Sub
         ElseIf tlv.CheckedItems.Count < 1 Then
-            MsgBox(Nosa("check_one_item"), MsgBoxStyle.Information, Nothing)
+            MsgBox(LangText("check_one_item"), MsgBoxStyle.Information, Nothing)
             Exit Sub
         End If
 
@@ -809,7 +809,7 @@ Public Class Main
         Dim sqliteItems As New Dictionary(Of String, List(Of ListViewItem))
 
         resSize = 0
-        lDescProg.Text = Nosa("clean_prv")
+        lDescProg.Text = LangText("clean_prv")
         tlv.BeginUpdate()
 
         Dim prog = 0
@@ -989,15 +989,15 @@ Public Class Main
 
         SetEnabled(True, "C")
         bClean.Tag = "F"
-        lSum.Text = Nosa("cleaned") & IntelligentSize(resSize) & ", " & Format(fCount, "#,0") & " " & Nosa("ress") & " - " & _
-            Nosa("spent2") & GetTimeWithUnit(DateDiff(DateInterval.Second, stime, Now))
+        lSum.Text = LangText("cleaned") & IntelligentSize(resSize) & ", " & Format(fCount, "#,0") & " " & LangText("ress") & " - " & _
+            LangText("spent2") & GetTimeWithUnit(DateDiff(DateInterval.Second, stime, Now))
         lSum.Tag = "C|" & resSize & "|" & fCount & "|" & DateDiff(DateInterval.Second, stime, Now)
         lSum.ForeColor = Color.FromArgb(0, 174, 29)
-        lDescProg.Text = Nosa("done")
+        lDescProg.Text = LangText("done")
 
         My.Computer.Audio.Play(startPath & "\sounds\finished.wav")
         ' Items still checked here are the traces that could not be removed.
-        If tlv.CheckedItems.Count > 0 Then MsgBox(Nosa("clean_reasons") & vbCrLf & Nosa("del_reasons"), MsgBoxStyle.Information, Nothing)
+        If tlv.CheckedItems.Count > 0 Then MsgBox(LangText("clean_reasons") & vbCrLf & LangText("del_reasons"), MsgBoxStyle.Information, Nothing)
     End Sub
 
     Private Sub ll_LinkClicked(sender As Object, e As System.Windows.Forms.LinkLabelLinkClickedEventArgs) Handles llPro.LinkClicked, llOpenLoc.LinkClicked, llRecom.LinkClicked, llAll.LinkClicked, llNone.LinkClicked, llExport.LinkClicked
@@ -1009,16 +1009,16 @@ Public Class Main
         ' Export needs only a non-empty list. Properties and Open location act on the first
         ' selected item.
         If General.InStrings(ctrl.Name, "llOpenLoc", "llExport", "llPro") Then
-            If tlv.Items.Count < 1 Then MsgBox(Nosa("no_data"), MsgBoxStyle.Information, Nothing) : Exit Sub
+            If tlv.Items.Count < 1 Then MsgBox(LangText("no_data"), MsgBoxStyle.Information, Nothing) : Exit Sub
 
-            If tlv.SelectedItems.Count < 1 AndAlso Not ctrl.Name = "llExport" Then MsgBox(Nosa("sel_item"), MsgBoxStyle.Information, Nothing) : Exit Sub
+            If tlv.SelectedItems.Count < 1 AndAlso Not ctrl.Name = "llExport" Then MsgBox(LangText("sel_item"), MsgBoxStyle.Information, Nothing) : Exit Sub
 
             If tlv.SelectedItems.Count > 0 Then i = CType(tlv.SelectedItems(0).Tag, Dictionary(Of String, String))
         End If
 
         Select Case CType(sender, Control).Name
             Case "llExport"
-                WaitPrompt(Nosa("outputting"), Me, lProgress)
+                WaitPrompt(LangText("outputting"), Me, lProgress)
                 OutputResources()
                 AfterPrompt(Me, lProgress)
             Case "llAll"
@@ -1037,10 +1037,10 @@ Public Class Main
                     If FileIO.FileSystem.FileExists(fn) OrElse FileIO.FileSystem.DirectoryExists(fn) Then
                         TFile.ShowProperty(Me.Handle, fn)
                     Else
-                        MsgBox(Nosa("path_no_exist1") & vbCrLf & fn, MsgBoxStyle.Information)
+                        MsgBox(LangText("path_no_exist1") & vbCrLf & fn, MsgBoxStyle.Information)
                     End If
                 Else
-                    MsgBox(Nosa("cmd_na"), MsgBoxStyle.Information)
+                    MsgBox(LangText("cmd_na"), MsgBoxStyle.Information)
                 End If
             Case "llRecom"
                 ttv.Nodes("prv.wma").Checked = True
@@ -1064,14 +1064,14 @@ Public Class Main
             Case "llOpenLoc"
                 Select Case i("location").Substring(0, 4)
                     Case "NOL:", "DBR:"
-                        MsgBox(Nosa("cmd_na"), MsgBoxStyle.Information)
+                        MsgBox(LangText("cmd_na"), MsgBoxStyle.Information)
                     Case "FOF:"
                         ' Opens the containing folder, not the item itself.
                         Dim fn = Path.GetDirectoryName(i("location").Replace("FOF:", ""))
                         If FileIO.FileSystem.DirectoryExists(fn) Then
                             TFile.ExecFileFolder(fn)
                         Else
-                            MsgBox(Nosa("path_no_exist1") & vbCrLf & fn, MsgBoxStyle.Information)
+                            MsgBox(LangText("path_no_exist1") & vbCrLf & fn, MsgBoxStyle.Information)
                         End If
                     Case "REG:"
                         ' A running regedit is closed first because LastKey is read only when
@@ -1198,7 +1198,7 @@ Public Class Main
     Private Sub Scan(name As String)
         If Not startPath Like "*Debug" Then On Error Resume Next
         Dim node = ttv.Nodes(name.Substring(0, name.LastIndexOf("."))).Nodes(name)
-        lDescProg.Text = Nosa("scanning") & node.Parent.Text.Replace("&", "&&") & " -> " & node.Text.Replace("&", "&&")
+        lDescProg.Text = LangText("scanning") & node.Parent.Text.Replace("&", "&&") & " -> " & node.Text.Replace("&", "&&")
 
         Dim appData = Environment.GetFolderPath(Environment.SpecialFolder.ApplicationData)
         Dim explorer = "HKCU\Software\Microsoft\Windows\CurrentVersion\Explorer"
@@ -1278,7 +1278,7 @@ Public Class Main
                 For Each f In If(mf, {"places.sqlite", "cookies.sqlite", "formhistory.sqlite"}, {"History", "Cookies", "Web Data", "Login Data"})
                     If File.Exists(dataPath & "\" & f) Then total += New FileInfo(dataPath & "\" & f).Length
                 Next
-                If total > 0 Then AddTrace(node, "NOL:" & code, Nosa("compact_db"), total, "compact_db", False)
+                If total > 0 Then AddTrace(node, "NOL:" & code, LangText("compact_db"), total, "compact_db", False)
         End Select
     End Sub
 
@@ -1290,11 +1290,11 @@ Public Class Main
     Private Function AddTrace(node As TreeNode, location As String, res As String, Optional bytes As Long = -1, Optional resKey As String = Nothing, Optional counted As Boolean = True) As ListViewItem
         Dim key = If(node.Tag Is Nothing, node.Name, node.Tag.ToString)
         Dim i As New Dictionary(Of String, String) From {{"location", location}, {"type.lang", key}}
-        Dim item = tlv.Items.Add(Nosa(key), node.Parent.ImageIndex)
+        Dim item = tlv.Items.Add(LangText(key), node.Parent.ImageIndex)
         item.SubItems.Add(res)
         If resKey IsNot Nothing Then i.Add("res.lang", resKey)
         If bytes < 0 Then
-            item.SubItems.Add(Nosa("na"))
+            item.SubItems.Add(LangText("na"))
             i.Add("size.lang", "na")
         Else
             item.SubItems.Add(IntelligentSize(bytes))
@@ -1410,7 +1410,7 @@ Public Class Main
             Case "MF" : procs = Process.GetProcessesByName("firefox")
         End Select
         If procs.Length = 0 Then Return True
-        If MsgBox(Nosa("prv." & code.ToLower) & Nosa("close_browser"), MsgBoxStyle.Question + MsgBoxStyle.YesNo, Nothing) <> MsgBoxResult.Yes Then Return False
+        If MsgBox(LangText("prv." & code.ToLower) & LangText("close_browser"), MsgBoxStyle.Question + MsgBoxStyle.YesNo, Nothing) <> MsgBoxResult.Yes Then Return False
         For Each p In procs
             p.Kill()
             p.WaitForExit(5000)
@@ -1423,10 +1423,10 @@ Public Class Main
     ''' line per item in list order, kind, resource and size tab-separated.
     ''' </summary>
     Private Sub OutputResources()
-        Using sfd As New SaveFileDialog With {.Filter = Nosa("txt_files") & " (*.txt)|*.txt", .FileName = "traces.txt"}
+        Using sfd As New SaveFileDialog With {.Filter = LangText("txt_files") & " (*.txt)|*.txt", .FileName = "traces.txt"}
             If sfd.ShowDialog(Me) <> DialogResult.OK Then Exit Sub
             Using sw As New StreamWriter(sfd.FileName, False, System.Text.Encoding.UTF8)
-                sw.WriteLine(Nosa("type") & vbTab & Nosa("res") & vbTab & Nosa("size"))
+                sw.WriteLine(LangText("type") & vbTab & LangText("res") & vbTab & LangText("size"))
                 For Each item As ListViewItem In tlv.Items
                     sw.WriteLine(item.Text & vbTab & item.SubItems(1).Text & vbTab & item.SubItems(2).Text)
                 Next
@@ -1449,23 +1449,23 @@ Public Class Main
         Catch
         End Try
         If lines Is Nothing OrElse Not Version.TryParse(lines(0).Trim, latest) Then
-            If Not silent Then MsgBox(Nosa("check_fail"), MsgBoxStyle.Exclamation, Nothing)
+            If Not silent Then MsgBox(LangText("check_fail"), MsgBoxStyle.Exclamation, Nothing)
             Exit Sub
         End If
 
         ' This program is version 1.0 build 001, as lVer shows it.
         If latest > New Version(1, 0, 1) Then
-            lNews.Text = Nosa("new_found") & lines(0).Trim
+            lNews.Text = LangText("new_found") & lines(0).Trim
             lNews.Tag = "ShowHis"
             lNews.Visible = True
-            If Not silent Then MsgBox(Nosa("new_avail") & lines(0).Trim, MsgBoxStyle.Information, Nothing)
+            If Not silent Then MsgBox(LangText("new_avail") & lines(0).Trim, MsgBoxStyle.Information, Nothing)
         Else
             If lines.Length > 2 AndAlso lines(1).Trim.Length > 0 Then
                 lNews.Text = lines(1).Trim
                 lNews.Tag = lines(2).Trim
                 lNews.Visible = True
             End If
-            If Not silent Then MsgBox(Nosa("latest"), MsgBoxStyle.Information, Nothing)
+            If Not silent Then MsgBox(LangText("latest"), MsgBoxStyle.Information, Nothing)
         End If
     End Sub
 

@@ -122,7 +122,7 @@ Public Class MainWindowTests
             Assert.Equal("de", My.MySettings.Default.lang)
             Assert.Equal("Empfohlen", m.llRecom.Text)
             Assert.Equal(m.ttv.Nodes("prv.wma").Nodes("prv.wma.rd").Text, m.tlv.Items(0).Text)
-            Assert.StartsWith(Nosa("found2"), m.lSum.Text)
+            Assert.StartsWith(LangText("found2"), m.lSum.Text)
             Assert.True(CType(m.cmsLangs.Items.Cast(Of ToolStripItem).First(Function(i) i.Text = "Deutsch"), ToolStripMenuItem).Checked)
             m.Something_Click(m.lWinExt, EventArgs.Empty)
             Assert.Equal({"https://example.com/de/features"}, Opened(1))
