@@ -20,7 +20,7 @@ Public Class Main
     ''' Branches are chosen by control name, so renaming a control in the designer silently drops
     ''' its action.
     ''' </summary>
-    Sub Something_Click(sender As Object, e As System.EventArgs) Handles _
+    Sub Labels_Click(sender As Object, e As System.EventArgs) Handles _
         lLogo.Click, lWinExt.Click, lDonate.Click, lNews.Click, _
         lEFN.Click, lMenu.Click, lThemes.Click, lFB.Click, lTwitter.Click, _
         lCompLogo.Click, lLang.Click
@@ -1147,7 +1147,7 @@ Public Class Main
 
     Private Sub SetTheme()
         If Not startPath Like "*Debug" Then On Error Resume Next
-        ' The theme names must match cmsThemes_ItemClicked and the check marks in Something_Click.
+        ' The theme names must match cmsThemes_ItemClicked and the check marks in Labels_Click.
         theme.Clear()
         If My.Settings.theme.Trim.Length < 1 Then My.Settings.theme = "Blue"
         Select Case My.Settings.theme

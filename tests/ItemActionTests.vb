@@ -93,14 +93,14 @@ Public Class ItemActionTests
             Serving("1.0.2" & vbLf, Sub() Assert.Equal({"App|A new version is out: v1.0.2"}, Answer(DialogResult.OK, Sub() Click(m.tsmiCheckVersion))))
             Assert.True(m.lNews.Visible)
             Assert.Equal("New version found: v1.0.2", m.lNews.Text)
-            m.Something_Click(m.lNews, EventArgs.Empty)
+            m.Labels_Click(m.lNews, EventArgs.Empty)
             Assert.Equal({"https://example.com/updates"}, Opened(1))
         End Using
         Using m = NewMain()
             Serving("1.0.1" & vbLf & "Spring news" & vbLf & "https://example.com/news" & vbLf,
                     Sub() Assert.Equal({"App|You are using the latest version."}, Answer(DialogResult.OK, Sub() Click(m.tsmiCheckVersion))))
             Assert.Equal("Spring news", m.lNews.Text)
-            m.Something_Click(m.lNews, EventArgs.Empty)
+            m.Labels_Click(m.lNews, EventArgs.Empty)
             Assert.Equal({"https://example.com/news"}, Opened(1))
             Assert.Equal({"App|The check for the latest version failed."}, Answer(DialogResult.OK, Sub() Click(m.tsmiCheckVersion)))
         End Using

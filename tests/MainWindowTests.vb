@@ -21,7 +21,7 @@ Public Class MainWindowTests
         Next
         My.MySettings.Default.Reload()
         Using m = NewMain()
-            m.Something_Click(m.lThemes, EventArgs.Empty)
+            m.Labels_Click(m.lThemes, EventArgs.Empty)
             Assert.True(m.tsmiBlue.Checked)
             Click(m.tsmiGray)
             Assert.Equal(Color.FromArgb(79, 79, 79), m.pBanner.BackColor)
@@ -32,7 +32,7 @@ Public Class MainWindowTests
         Assert.Equal("en", My.MySettings.Default.lang)
         Using m = NewMain()
             Assert.Equal(Color.FromArgb(79, 79, 79), m.pBottom.BackColor)
-            m.Something_Click(m.lThemes, EventArgs.Empty)
+            m.Labels_Click(m.lThemes, EventArgs.Empty)
             Assert.True(m.tsmiGray.Checked)
             Click(m.tsmiBlue)
         End Using
@@ -46,7 +46,7 @@ Public Class MainWindowTests
             Next
             Raise(m, "Me_KeyUp", m, New KeyEventArgs(Keys.F1))
             For Each c In {m.lLogo, m.lEFN, m.lCompLogo, m.lWinExt, m.lDonate, m.lFB, m.lTwitter}
-                m.Something_Click(c, EventArgs.Empty)
+                m.Labels_Click(c, EventArgs.Empty)
             Next
             Dim expected = {"help", "updates", "support", "home", "freeware", "company", "translate", "recommend", "help",
                 "home", "home", "company", "features", "donate", "facebook", "twitter"}.Select(Function(p) "https://example.com/" & p)
@@ -124,7 +124,7 @@ Public Class MainWindowTests
             Assert.Equal(m.ttv.Nodes("prv.wma").Nodes("prv.wma.rd").Text, m.tlv.Items(0).Text)
             Assert.StartsWith(LangText("found2"), m.lSum.Text)
             Assert.True(CType(m.cmsLangs.Items.Cast(Of ToolStripItem).First(Function(i) i.Text = "Deutsch"), ToolStripMenuItem).Checked)
-            m.Something_Click(m.lWinExt, EventArgs.Empty)
+            m.Labels_Click(m.lWinExt, EventArgs.Empty)
             Assert.Equal({"https://example.com/de/features"}, Opened(1))
             My.MySettings.Default.Reload()
             Assert.Equal("de", My.MySettings.Default.lang)
