@@ -805,7 +805,7 @@ Public Class Main
         Dim fCount = tlv.CheckedItems.Count
 
         Dim sqlite As New SQLiteService
-        Dim sqliteHasData As New Dictionary(Of String, List(Of String))
+        Dim sqliteValues As New Dictionary(Of String, List(Of String))
         Dim sqliteItems As New Dictionary(Of String, List(Of ListViewItem))
 
         resSize = 0
@@ -924,8 +924,8 @@ Public Class Main
                     ' their items are collected per group so each file, table and column gets a
                     ' single DELETE after the loop, and the items leave the list once it succeeds.
                     Dim loc = Split(i("location"), "^:*")
-                    If Not sqliteHasData.ContainsKey(loc(0)) Then sqliteHasData.Add(loc(0), New List(Of String)) : sqliteItems.Add(loc(0), New List(Of ListViewItem))
-                    sqliteHasData(loc(0)).Add(loc(1))
+                    If Not sqliteValues.ContainsKey(loc(0)) Then sqliteValues.Add(loc(0), New List(Of String)) : sqliteItems.Add(loc(0), New List(Of ListViewItem))
+                    sqliteValues(loc(0)).Add(loc(1))
                     sqliteItems(loc(0)).Add(item)
             End Select
 
@@ -937,7 +937,7 @@ Public Class Main
         Next
         tlv.EndUpdate()
 
-        For Each kvp In sqliteHasData
+        For Each kvp In sqliteValues
             fName = String.Empty
             For Each where In kvp.Value
                 ' Each value becomes a quoted SQL literal with single quotes doubled. For example,
