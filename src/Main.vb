@@ -1114,32 +1114,32 @@ Public Class Main
         tlv.BeginUpdate()
         Dim item As ListViewItem
 
-        For Each fii As ListViewItem In tlv.Items
+        For Each lvi As ListViewItem In tlv.Items
             ' Uses the same node-to-item matching as tv_AfterSelect. The list scrolls to the first
             ' item whose check state changed.
             If Not e.Node.Name Like "prv.wma.*" Then
                 If e.Node.Name = "prv.wma" Then
-                    If fii.ImageIndex <> 0 Then Continue For
+                    If lvi.ImageIndex <> 0 Then Continue For
                 ElseIf e.Node.Name = "prv.gc" Then
-                    If fii.ImageIndex <> 1 Then Continue For
+                    If lvi.ImageIndex <> 1 Then Continue For
                 ElseIf e.Node.Name Like "prv.gc.*" Then
-                    If fii.ImageIndex <> 1 OrElse Not fii.Text = e.Node.Text Then Continue For
+                    If lvi.ImageIndex <> 1 OrElse Not lvi.Text = e.Node.Text Then Continue For
                 ElseIf e.Node.Name = "prv.me" Then
-                    If fii.ImageIndex <> 2 Then Continue For
+                    If lvi.ImageIndex <> 2 Then Continue For
                 ElseIf e.Node.Name Like "prv.me.*" Then
-                    If fii.ImageIndex <> 2 OrElse Not fii.Text = e.Node.Text Then Continue For
+                    If lvi.ImageIndex <> 2 OrElse Not lvi.Text = e.Node.Text Then Continue For
                 ElseIf e.Node.Name = "prv.mf" Then
-                    If fii.ImageIndex <> 3 Then Continue For
+                    If lvi.ImageIndex <> 3 Then Continue For
                 ElseIf e.Node.Name Like "prv.mf.*" Then
-                    If fii.ImageIndex <> 3 OrElse Not fii.Text = e.Node.Text Then Continue For
+                    If lvi.ImageIndex <> 3 OrElse Not lvi.Text = e.Node.Text Then Continue For
                 Else
                     Continue For
                 End If
             Else
-                If Not fii.Text = e.Node.Text Then Continue For
+                If Not lvi.Text = e.Node.Text Then Continue For
             End If
-            fii.Checked = e.Node.Checked
-            If item Is Nothing Then item = fii
+            lvi.Checked = e.Node.Checked
+            If item Is Nothing Then item = lvi
         Next
         If item IsNot Nothing Then tlv.TopItem = item
         tlv.EndUpdate()
