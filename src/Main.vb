@@ -843,8 +843,7 @@ Public Class Main
                         hKey = hKey.OpenSubKey(path(0).Substring(5), True)
                         If val.Length = 1 Then
                             If val(0) = "*" Then
-                                Dim names = hKey.GetValueNames
-                                For Each vname In names
+                                For Each vname In hKey.GetValueNames
                                     hKey.DeleteValue(vname)
                                 Next
                             Else
@@ -1016,7 +1015,7 @@ Public Class Main
             If tlv.SelectedItems.Count > 0 Then i = CType(tlv.SelectedItems(0).Tag, Dictionary(Of String, String))
         End If
 
-        Select Case CType(sender, Control).Name
+        Select Case ctrl.Name
             Case "llExport"
                 WaitPrompt(LangText("outputting"), Me, lProgress)
                 OutputResources()
